@@ -178,7 +178,7 @@ Partial Class frmGongJu
         'numNianDu
         '
         Me.numNianDu.Location = New System.Drawing.Point(104, 64)
-        Me.numNianDu.Maximum = New Decimal(New Integer() {2020, 0, 0, 0})
+        Me.numNianDu.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.numNianDu.Minimum = New Decimal(New Integer() {1999, 0, 0, 0})
         Me.numNianDu.Name = "numNianDu"
         Me.numNianDu.Size = New System.Drawing.Size(112, 21)

@@ -6,7 +6,7 @@ Public Class frmGongJu
     End Sub
 
     Private Sub frmGongJu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The value must lie within the designer's range of 1999 to 2020, or NumericUpDown throws.
+        ' The value must lie within the designer's range of 1999 to 9999, or NumericUpDown throws.
         numNianDu.Value = Year(Now)
         Me.Text = Application.ProductName
 

@@ -11,6 +11,16 @@ Module modMain
 
     Public Pic(3) As String
 
+    Public Sub Main()
+        With System.Configuration.ConfigurationManager.AppSettings
+            clsCN.DBServer = .Item("DBServer")
+            clsCN.DBUser = .Item("DBUser")
+            clsCN.DBPass = .Item("DBPass")
+            clsCN.DBName = .Item("DBName")
+        End With
+        Application.Run(New frmGongJu)
+    End Sub
+
     Public Function GetSysPath() As String
         Dim app_path As String = Application.StartupPath()
         ' Adds a backslash only when it is missing, so "C:\App" becomes "C:\App\" and file names

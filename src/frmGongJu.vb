@@ -97,7 +97,7 @@ Public Class frmGongJu
 
         iZhangHao = Trim(txtZHangHao.Text)
         If iZhangHao = "" Then
-            lbMsg.ForeColor = Color.Red
+            lbMsg.ForeColor = ErrColor
             lbMsg.Text = "请录入账套号！"
             txtZHangHao.Focus()
             Exit Sub

@@ -22,7 +22,7 @@ Public Class frmGongJu
         Dim lv As ListViewItem
 
         lvDanJu.Items.Clear()
-        Dim CNt As New SqlClient.SqlConnection
+        Dim CNt As SqlClient.SqlConnection
         If TiaoJian <> "" Then
             ' Quotes are doubled so the title stays inside the LIKE literal; an empty filter lists
             ' every voucher type.
@@ -42,7 +42,6 @@ Public Class frmGongJu
             lv.SubItems.Add(Trim(rd("AppName").ToString))
             lv.SubItems.Add(Trim(rd("ItemTblName").ToString))
             lvDanJu.Items.Add(lv)
-            lv = Nothing
         End While
         rd.Close()
         CNt.Close()
@@ -57,7 +56,6 @@ Public Class frmGongJu
     End Sub
 
     Private Sub lvDanJu_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvDanJu.SelectedIndexChanged
-        Dim sCardNum As String
         Try
             ' SelectedIndexChanged also fires when the selection clears, and SelectedItems(0) then
             ' throws, so the handler just returns.
@@ -65,7 +63,6 @@ Public Class frmGongJu
         Catch ex As Exception
             Exit Sub
         End Try
-        sCardNum = lvDanJu.SelectedItems(0).SubItems(3).Text
     End Sub
 
     Private Sub btQueDing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btQueDing.Click
@@ -86,7 +83,6 @@ Public Class frmGongJu
 
         Dim cSQL As String
         Dim iZhangHao As String
-        Dim iNianDu As String
         Dim sTblName As String
         Dim iCardNumber As String
         Dim cGongJu As clsGongJu.clsGongJu
@@ -102,7 +98,6 @@ Public Class frmGongJu
             txtZHangHao.Focus()
             Exit Sub
         End If
-        iNianDu = numNianDu.Value
         iCardNumber = lvDanJu.SelectedItems(0).SubItems(1).Text
         ' Subitem indexes follow the column order added in Load: 1 is CardNumber, 3 is
         ' ItemTblName.
@@ -120,9 +115,6 @@ Public Class frmGongJu
         End With
 
         cConnDB = New clsConn.clsConn
-        cnSQL_XiuFu = New SqlClient.SqlConnection
-        cnSQL_YiJu = New SqlClient.SqlConnection
-
         cnSQL_YiJu = clsCN.ConnSQL
         With cConnDB
             .DBServer = clsCN.DBServer

@@ -87,8 +87,8 @@ Public Class frmGongJu
         Dim iCardNumber As String
         Dim cGongJu As clsGongJu.clsGongJu
         Dim cConnDB As clsConn.clsConn
-        Dim cnSQL_YiJu As SqlClient.SqlConnection
         Dim cnSQL_XiuFu As SqlClient.SqlConnection
+        Dim cnSQL_YiJu As SqlClient.SqlConnection
         Dim cnTong As String
 
         iZhangHao = Trim(txtZHangHao.Text)
@@ -115,7 +115,7 @@ Public Class frmGongJu
         End With
 
         cConnDB = New clsConn.clsConn
-        cnSQL_YiJu = clsCN.ConnSQL
+        cnSQL_XiuFu = clsCN.ConnSQL
         With cConnDB
             .DBServer = clsCN.DBServer
             .DBUser = clsCN.DBUser
@@ -127,8 +127,8 @@ Public Class frmGongJu
                 txtZHangHao.Focus()
                 Exit Sub
             End If
-            cnSQL_XiuFu = .ConnSQL
-            If cnSQL_XiuFu Is Nothing Then
+            cnSQL_YiJu = .ConnSQL
+            If cnSQL_YiJu Is Nothing Then
                 lbMsg.ForeColor = ErrColor
                 lbMsg.Text = "录入的帐套号或会计年度错误。" & cConnDB.ErrMsg
                 txtZHangHao.Focus()

@@ -82,31 +82,31 @@ Public Class frmGongJu
         End If
 
         Dim cSQL As String
-        Dim iZhangHao As String
+        Dim sZhangHao As String
         Dim sTblName As String
-        Dim iCardNumber As String
+        Dim sCardNumber As String
         Dim cGongJu As clsGongJu.clsGongJu
         Dim cConnDB As clsConn.clsConn
         Dim cnSQL_XiuFu As SqlClient.SqlConnection
         Dim cnSQL_YiJu As SqlClient.SqlConnection
-        Dim cnTong As String
+        Dim sTongDBName As String
 
-        iZhangHao = Trim(txtZHangHao.Text)
-        If iZhangHao = "" Then
+        sZhangHao = Trim(txtZHangHao.Text)
+        If sZhangHao = "" Then
             lbMsg.ForeColor = ErrColor
             lbMsg.Text = "请录入账套号！"
             txtZHangHao.Focus()
             Exit Sub
         End If
-        iCardNumber = lvDanJu.SelectedItems(0).SubItems(1).Text
+        sCardNumber = lvDanJu.SelectedItems(0).SubItems(1).Text
         ' Subitem indexes follow the column order added in Load: 1 is CardNumber, 3 is
         ' ItemTblName.
         sTblName = lvDanJu.SelectedItems(0).SubItems(3).Text
 
         cGongJu = New clsGongJu.clsGongJu
         With cGongJu
-            cnTong = .GetTongDBName(False, iZhangHao, numNianDu.Value)
-            If cnTong = "" Then
+            sTongDBName = .GetTongDBName(False, sZhangHao, numNianDu.Value)
+            If sTongDBName = "" Then
                 lbMsg.ForeColor = ErrColor
                 lbMsg.Text = "录入的帐套号或会计年度错误。" & cGongJu.ErrMsg
                 txtZHangHao.Focus()
@@ -154,10 +154,10 @@ Public Class frmGongJu
         ' copy cannot duplicate them. SELECT * relies on the table having the same columns in the
         ' same order in both databases.
         cSQL = "DELETE FROM " & sTblName & _
-                    " WHERE CardNum = '" & iCardNumber.Replace("'", "''") & "' " & _
+                    " WHERE CardNum = '" & sCardNumber.Replace("'", "''") & "' " & _
                " INSERT INTO " & sTblName & _
                " SELECT * FROM " & cConnDB.DBName & ".." & sTblName & _
-               " WHERE CardNum = '" & iCardNumber.Replace("'", "''") & "'"
+               " WHERE CardNum = '" & sCardNumber.Replace("'", "''") & "'"
 
         If clsCN.ExecSQL(cSQL) = True Then
             lbMsg.ForeColor = OKColor
